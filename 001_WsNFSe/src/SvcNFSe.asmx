@@ -1,0 +1,1 @@
+<%@ WebService Language="VB" CodeBehind="SvcNFSe.vb" Class="WsNFSe.SvcNFSe" %>

@@ -1,0 +1,1 @@
+<%@ WebService Language="VB" CodeBehind="Sintese.asmx.vb" Class="WsSintese.Sintese" %>
