@@ -39,12 +39,19 @@ Public Class SvcNFSe
 
     Private Function GravarFornecedor(ByVal objFornecedor As Fornecedor) As String
 
-        Return "Gravado!!!"
+        Return New WsSintese.Sintese().EnvioFornecedores(SerializarXml(objFornecedor))
     End Function
 
     Private Function GravarCotacao(ByVal objCotacao As Cotacao) As String
 
-        Return "Gravado!!!"
+        Return New WsSintese.Sintese().EnvioCotacoes(SerializarXml(objCotacao))
+    End Function
+
+    Private Function SerializarXml(ByVal objeto As Object) As String
+        Dim escritor As New System.IO.StringWriter()
+        Dim serializador As New System.Xml.Serialization.XmlSerializer(objeto.GetType())
+        serializador.Serialize(escritor, objeto)
+        Return escritor.ToString()
     End Function
 
 End Class
