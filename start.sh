@@ -9,7 +9,7 @@ top=$(cd "$(dirname "$0")" && pwd)
 nfse=$top/001_WsNFSe/src
 sintese=$top/002_WsSintese/src
 
-for p in stubs/smart11/smart11.vbproj 002_WsSintese/src/WsSintese.vbproj 001_WsNFSe/src/WsNFSe.vbproj; do
+for p in stubs/smart11/smart11.vbproj 001_WsNFSe/src/WsNFSe.vbproj; do
   dotnet build -nologo -v q "$top/$p"
 done
 cp "$top/stubs/smart11/bin/Debug/net48/smart11.dll" "$nfse/bin/"
